@@ -1,0 +1,140 @@
+Imports System.Data
+Imports System.Web.UI
+Imports System.Text
+Imports System.Web.UI.WebControls
+Imports Cylaza.Mediware.CAS.Domain.Framework
+Imports Cylaza.Mediware.CAS.Core
+Imports Cylaza.Mediware.CAS.Domain
+Imports System.Web.Script.Serialization
+Imports System.Web
+
+Partial Class LabResult_PrintBlockUnblock
+    Inherits System.Web.UI.Page
+
+    Dim _genFn As New GenFunction
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        _genFn.CheckSession()
+        If Not Page.IsPostBack Then
+            Try
+                FillcmbWiseSelection()
+                LoadRights()
+                LoadClinic()
+                Dim resultbll As New LabResultBLL
+                Dim lab As New LABParameterSettingDTO
+                lab = resultbll.GetLabParameter(Session("HoCode"), Session("LbCode"))
+            Catch ex As Exception
+                Dim gen As New GenFunction
+                gen.RunScript(Me, "ShowError('Error','Something Wrong Happened ');", True)
+            End Try
+        End If
+    End Sub
+
+#Region "Functions"
+    Private Sub LoadRights()
+        Dim mnuBll As New MenuBLL
+        Dim mnudt As New DataTable
+        Dim navigatemsg As New System.Text.StringBuilder
+        Dim usercode As String = ""
+        mnudt = mnuBll.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "LR", "S", "")
+        ViewState("Rights") = mnudt
+    End Sub
+
+    Private Sub LoadClinic()
+        Try
+            Dim dtClinic As New DataTable
+            Dim _LabResultBLL As New LabResultBLL
+            dtClinic = _LabResultBLL.GetMultiHospitals("")
+            Dim Clinic As New ListItem("--Select --", "")
+            If dtClinic.Rows.Count > 0 Then
+                cmbClinic.DataSource = dtClinic
+                cmbClinic.DataTextField = "MHC_DESC"
+                cmbClinic.DataValueField = "MH_CODE"
+                cmbClinic.DataBind()
+                cmbClinic.Items.Insert(0, Clinic)
+            End If
+        Catch ex As Exception
+            _genFn.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.RunScript(Me, "ShowError('Error','Something wrong happens ');", True)
+        End Try
+    End Sub
+
+#End Region
+
+#Region " Web Methods "
+
+    <Web.Services.WebMethod()> _
+    Public Shared Function SavePrintUnBlock(ByVal paramData As Generic.Dictionary(Of String, String)) As String
+        Dim _labresutlbll As New LabResultBLL
+        Dim ds As New DataTable
+        Dim navigatemsg As New System.Text.StringBuilder
+        Dim gen As New GenFunction
+        Dim strUserid As String
+        navigatemsg.Append("")
+        strUserid = ""
+        Dim result As String
+        Try
+            gen.CheckSession()
+            Dim resutl As Object = _labresutlbll.SaveUpdateUnBlockPrint(paramData("Pd_CODE"), paramData("BmcSlno"), paramData("BmcCnt"), paramData("testPD_CODE"), paramData("PtNo"), paramData("chkAll"), HttpContext.Current.Session("UserCode"), paramData("Reason"), paramData("Mode"), paramData("Dblveri"), paramData("FromVerification"))
+            If resutl = True Then
+                result = "T"
+            Else
+                result = "F"
+            End If
+        Catch ex As Exception
+            Dim genfn As New GenFunction
+            genfn.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            result = "F"
+        End Try
+        Return result
+    End Function
+
+
+    Public Sub FillcmbWiseSelection()
+        Try
+            Dim _LabResultBLL As New LabResultBLL
+            Dim lab As LABParameterSettingDTO
+            Dim LabOut As String = ""
+            If IsNothing(Session("LbCode")) Then
+                LabOut = New LabResultBLL().GetLabOutLet(Session("HoCode").ToString.Trim).Trim
+            Else
+                LabOut = Session("LbCode").ToString
+            End If
+            lab = _LabResultBLL.GetLabParameter(Session("HoCode"), LabOut)
+            Dim lstItem As ListItem
+            lstItem = New ListItem("Bill# Wise", "BW")
+            lstItem.Attributes.Add("data-accesskey", "1")
+            lstItem.Attributes.Add("title", "Bill# [Alt+1]")
+            cmbWiseSelection.Items.Add(lstItem)
+            lstItem = New ListItem("Patient ID Wise", "PW")
+            lstItem.Attributes.Add("data-accesskey", "2")
+            lstItem.Attributes.Add("title", "Patient ID [Alt+2]")
+            cmbWiseSelection.Items.Add(lstItem)
+            If lab.EnableSrvceNosearch = "Y" Then
+                lstItem = New ListItem("Service# Wise", "SR")
+                lstItem.Attributes.Add("data-accesskey", "6")
+                lstItem.Attributes.Add("title", "Service# [Alt+3]")
+                cmbWiseSelection.Items.Add(lstItem)
+            End If
+            Dim strhtml As String = "BW,PW,SR"
+            If Not IsNothing(Request("SearchSelection")) Then
+                If strhtml.Contains(Request("SearchSelection")) Then
+                    lstItem = cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim)
+                Else
+                    lstItem = cmbWiseSelection.Items.FindByValue("BW")
+                End If
+            Else
+                lstItem = cmbWiseSelection.Items.FindByValue("BW")
+            End If
+            lstItem.Selected = True
+        Catch ex As Exception
+            Dim genFn As New GenFunction
+            genFn.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+        End Try
+    End Sub
+
+#End Region
+
+    Protected Sub btnUnBlock_ServerClick(sender As Object, e As EventArgs) Handles btnUnBlock.ServerClick
+
+    End Sub
+End Class

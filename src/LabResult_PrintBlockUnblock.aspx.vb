@@ -88,6 +88,26 @@ Partial Class LabResult_PrintBlockUnblock
         Return result
     End Function
 
+    <Web.Services.WebMethod()> _
+    Public Shared Function GetResultDetails(ByVal searchType As String, ByVal searchValue As String) As String
+        Dim gen As New GenFunction
+        Dim result As String = ""
+        Try
+            gen.CheckSession()
+            Dim dt As DataTable = New LabResultBLL().GetPrintBlockResult(searchType, searchValue)
+            If dt.Rows.Count > 0 Then
+                Dim row As New Generic.Dictionary(Of String, Object)
+                For Each col As DataColumn In dt.Columns
+                    row(col.ColumnName) = dt.Rows(0)(col)
+                Next
+                result = New JavaScriptSerializer().Serialize(row)
+            End If
+        Catch ex As Exception
+            gen.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+        End Try
+        Return result
+    End Function
+
 
     Public Sub FillcmbWiseSelection()
         Try
@@ -135,6 +155,12 @@ Partial Class LabResult_PrintBlockUnblock
 #End Region
 
     Protected Sub btnUnBlock_ServerClick(sender As Object, e As EventArgs) Handles btnUnBlock.ServerClick
-
+        Try
+            Dim unblocked As Boolean = New LabResultBLL().SaveUpdateUnBlockPrint(hidUBpdCode.Value, hidUBBmcSlno.Value, hidUBBmcCnt.Value, hidUBTestPdCode.Value, hidUBPtNo.Value, If(chkUbCheckAll.Checked, "Y", "N"), Session("UserCode"), txtUBReason.Value, "U", "N", "N")
+            _genFn.RunScript(Me, If(unblocked, "ShowError('UnBlock','Result print unblocked');", "ShowError('Error','Result print not unblocked');"), True)
+        Catch ex As Exception
+            _genFn.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.RunScript(Me, "ShowError('Error','Something wrong happens ');", True)
+        End Try
     End Sub
 End Class

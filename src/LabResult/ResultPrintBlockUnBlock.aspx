@@ -1,5 +1,5 @@
 <%@ Page Language="VB" AutoEventWireup="false" Inherits="LabResult_PrintBlockUnblock"
-    EnableEventValidation="false" Debug="true" CodeFile="ResultPrintBlockUnBlock.aspx.vb" %>
+    EnableEventValidation="false" Debug="true" CodeBehind="ResultPrintBlockUnBlock.aspx.vb" %>
 
 <!DOCTYPE html>
 <html>
@@ -80,12 +80,12 @@
                         </td>
                         <td>
                             <select id="cmbPatType" runat="server">
-                                <asp:ListItem Value="0">--Type--</asp:ListItem>
-                                <asp:ListItem Value="C">Cash</asp:ListItem>
-                                <asp:ListItem Value="M">Complimentary</asp:ListItem>
-                                <asp:ListItem Value="R">Credit</asp:ListItem>
-                                <asp:ListItem Value="I">Inpatient</asp:ListItem>
-                                <asp:ListItem Value="O">OP-Credit</asp:ListItem>
+                                <option value="0">--Type--</option>
+                                <option value="C">Cash</option>
+                                <option value="M">Complimentary</option>
+                                <option value="R">Credit</option>
+                                <option value="I">Inpatient</option>
+                                <option value="O">OP-Credit</option>
                             </select>
                         </td>
                     </tr>

@@ -20,11 +20,9 @@ Partial Class LabResult_PrintBlockUnblock
                 LoadRights()
                 LoadClinic()
                 Dim resultbll As New LabResultBLL
-                Dim lab As New LABParameterSettingDTO
-                lab = resultbll.GetLabParameter(Session("HoCode"), Session("LbCode"))
+                Dim lab As LABParameterSettingDTO = resultbll.GetLabParameter(Session("HoCode"), Session("LbCode"))
             Catch ex As Exception
-                Dim gen As New GenFunction
-                gen.RunScript(Me, "ShowError('Error','Something Wrong Happened ');", True)
+                _genFn.RunScript(Me, "ShowError('Error','Something Wrong Happened ');", True)
             End Try
         End If
     End Sub
@@ -32,18 +30,13 @@ Partial Class LabResult_PrintBlockUnblock
 #Region "Functions"
     Private Sub LoadRights()
         Dim mnuBll As New MenuBLL
-        Dim mnudt As New DataTable
-        Dim navigatemsg As New System.Text.StringBuilder
-        Dim usercode As String = ""
-        mnudt = mnuBll.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "LR", "S", "")
-        ViewState("Rights") = mnudt
+        ViewState("Rights") = mnuBll.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "LR", "S", "")
     End Sub
 
     Private Sub LoadClinic()
         Try
-            Dim dtClinic As New DataTable
             Dim _LabResultBLL As New LabResultBLL
-            dtClinic = _LabResultBLL.GetMultiHospitals("")
+            Dim dtClinic As DataTable = _LabResultBLL.GetMultiHospitals("")
             Dim Clinic As New ListItem("--Select --", "")
             If dtClinic.Rows.Count > 0 Then
                 cmbClinic.DataSource = dtClinic
@@ -64,25 +57,19 @@ Partial Class LabResult_PrintBlockUnblock
 
     <Web.Services.WebMethod()> _
     Public Shared Function SavePrintUnBlock(ByVal paramData As Generic.Dictionary(Of String, String)) As String
-        Dim _labresutlbll As New LabResultBLL
-        Dim ds As New DataTable
-        Dim navigatemsg As New System.Text.StringBuilder
+        Dim _labResultBll As New LabResultBLL
         Dim gen As New GenFunction
-        Dim strUserid As String
-        navigatemsg.Append("")
-        strUserid = ""
         Dim result As String
         Try
             gen.CheckSession()
-            Dim resutl As Object = _labresutlbll.SaveUpdateUnBlockPrint(paramData("Pd_CODE"), paramData("BmcSlno"), paramData("BmcCnt"), paramData("testPD_CODE"), paramData("PtNo"), paramData("chkAll"), HttpContext.Current.Session("UserCode"), paramData("Reason"), paramData("Mode"), paramData("Dblveri"), paramData("FromVerification"))
-            If resutl = True Then
+            Dim saved As Boolean = _labResultBll.SaveUpdateUnBlockPrint(paramData("Pd_CODE"), paramData("BmcSlno"), paramData("BmcCnt"), paramData("testPD_CODE"), paramData("PtNo"), paramData("chkAll"), HttpContext.Current.Session("UserCode"), paramData("Reason"), paramData("Mode"), paramData("Dblveri"), paramData("FromVerification"))
+            If saved Then
                 result = "T"
             Else
                 result = "F"
             End If
         Catch ex As Exception
-            Dim genfn As New GenFunction
-            genfn.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            gen.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             result = "F"
         End Try
         Return result
@@ -115,7 +102,7 @@ Partial Class LabResult_PrintBlockUnblock
             Dim lab As LABParameterSettingDTO
             Dim LabOut As String = ""
             If IsNothing(Session("LbCode")) Then
-                LabOut = New LabResultBLL().GetLabOutLet(Session("HoCode").ToString.Trim).Trim
+                LabOut = _LabResultBLL.GetLabOutLet(Session("HoCode").ToString.Trim).Trim
             Else
                 LabOut = Session("LbCode").ToString
             End If
@@ -135,9 +122,9 @@ Partial Class LabResult_PrintBlockUnblock
                 lstItem.Attributes.Add("title", "Service# [Alt+3]")
                 cmbWiseSelection.Items.Add(lstItem)
             End If
-            Dim strhtml As String = "BW,PW,SR"
+            Dim strSearchKinds As String = "BW,PW,SR"
             If Not IsNothing(Request("SearchSelection")) Then
-                If strhtml.Contains(Request("SearchSelection")) Then
+                If strSearchKinds.Contains(Request("SearchSelection")) Then
                     lstItem = cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim)
                 Else
                     lstItem = cmbWiseSelection.Items.FindByValue("BW")
@@ -147,8 +134,7 @@ Partial Class LabResult_PrintBlockUnblock
             End If
             lstItem.Selected = True
         Catch ex As Exception
-            Dim genFn As New GenFunction
-            genFn.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
 
